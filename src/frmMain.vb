@@ -196,7 +196,7 @@ Public Class frmMain
         objPop = Nothing
     End Sub
 
-    Private Sub btnCerrarVentana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCerrarVentana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCerrarVentana.Click
         Me.Visible = False
     End Sub
     Private Sub EscribirEnTray(ByVal texto As String)
