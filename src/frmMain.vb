@@ -95,7 +95,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub SetearIdioma(ByVal idioma As String)
         If idioma = "English" Then
-            Me.cmbIdioma.SelectedItem = 1
+            Me.cmbIdioma.SelectedIndex = 1
             Me.lblServidor.Text = _
             "POP3 Server"
             Me.lblPuerto.Text = "POP3 Port"
@@ -110,7 +110,7 @@ Public Class frmMain
             Me.btnCerrarVentana.Text = "Close"
             Me.Text = "EcoGetMail v0.2 - Configuration"
         Else
-            Me.cmbIdioma.SelectedItem = 0
+            Me.cmbIdioma.SelectedIndex = 0
             Me.lblServidor.Text = "Servidor POP3"
             Me.lblPuerto.Text = "Puerto POP3"
             Me.lblUsuario.Text = "Usuario"
@@ -131,7 +131,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub SetearIdiomaConfig(ByVal idioma As String)
         If idioma = "English" Then
-            Me.cmbIdioma.SelectedItem = 1
+            Me.cmbIdioma.SelectedIndex = 1
             Me.lblServidor.Text = "POP3 Server"
             Me.lblPuerto.Text = "POP3 Port"
             Me.lblUsuario.Text = "Username"
@@ -153,7 +153,7 @@ Public Class frmMain
             Me.MenuPopUp.MenuItems(5).Text = "Close"
 
         Else
-            Me.cmbIdioma.SelectedItem = 0
+            Me.cmbIdioma.SelectedIndex = 0
             Me.lblServidor.Text = "Servidor POP3"
             Me.lblPuerto.Text = "Puerto POP3"
             Me.lblUsuario.Text = "Usuario"
