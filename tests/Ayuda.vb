@@ -44,18 +44,15 @@ Module Ayuda
         GetType(frmMain).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, argumentos)
     End Sub
 
-    Function Campo(ByVal objeto As Object, ByVal nombre As String) As Object
-        Return objeto.GetType().GetField(nombre, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objeto)
+    Function Campo(ByVal tipo As Type, ByVal objeto As Object, ByVal nombre As String) As Object
+        Return tipo.GetField(nombre, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objeto)
     End Function
 
-    ''' <summary>Runs accion, which shows a modal dialog; respuesta runs once the dialog is open.</summary>
+    ''' <summary>Runs accion, which shows a modal dialog; respuesta runs every 200 ms until accion returns.</summary>
     Sub ConDialogo(ByVal accion As Action, ByVal respuesta As Action)
         Dim reloj As New Timer
         reloj.Interval = 200
-        AddHandler reloj.Tick, Sub()
-                                   reloj.Stop()
-                                   respuesta()
-                               End Sub
+        AddHandler reloj.Tick, Sub() respuesta()
         reloj.Start()
         accion()
         reloj.Stop()
@@ -67,7 +64,7 @@ Module Ayuda
         ConDialogo(accion, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.GetType().Name = "MessageBoxForm" Then
-                                       texto = CStr(Campo(f, "msgbox_text"))
+                                       texto = CStr(Campo(f.GetType(), f, "msgbox_text"))
                                        f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                                    End If
                                Next
