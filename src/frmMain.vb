@@ -45,6 +45,11 @@ Public Class frmMain
     Public Shared Datos As UserMail
     Private Directory As System.IO.Directory
     Public cantMails As Integer
+    ''' <summary>
+    ''' The icon handle the tray shows, released when the next count is drawn.
+    ''' </summary>
+    Private IconoDibujado As IntPtr
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
     Function Base64(ByVal input As String) As String
         Dim buffer As [Byte]() = Encoding.ASCII.GetBytes(input)
@@ -85,8 +90,9 @@ Public Class frmMain
         Datos = LeerConfiguracion("setup.ini")
         SetearIdiomaConfig(Datos.Idioma)
         ' Minutes are converted to milliseconds, so 5 gives 300000. The timer rejects an interval
-        ' below 1, so 0 minutes throws here. Above 35791 minutes the Integer product overflows.
-        Me.RelojRevisa.Interval = (Datos.MinutosCheck * 60000)
+        ' below 1, so 0 minutes or less checks every minute. Above 35791 minutes the Integer product
+        ' overflows.
+        Me.RelojRevisa.Interval = (Math.Max(Datos.MinutosCheck, 1) * 60000)
         Me.RelojRevisa.Enabled = True
     End Sub
     ''' <summary>
@@ -181,18 +187,24 @@ Public Class frmMain
 
     Private Sub GetCantMails()
         Dim objPop As New pop3.Mail.Pop.Pop3
-        If ConectarPOP(objPop) Then
-            objPop.GetAccountStat()
-            ' Counts up to and including 20 are drawn as a number; 21 or more draws the word
-            ' "Buy". The same check appears in RelojRevisa_Tick, Tray_MouseUp and
-            ' mnuActualizar_Click, so change all four together.
-            If objPop.MessageCount <= 20 Then
-                EscribirEnTray(CStr(objPop.MessageCount))
-            Else
-                EscribirEnTray("Buy")
+        Try
+            If ConectarPOP(objPop) Then
+                objPop.GetAccountStat()
+                ' Counts up to and including 20 are drawn as a number; 21 or more draws the word
+                ' "Buy". The same check appears in RelojRevisa_Tick, Tray_MouseUp and
+                ' mnuActualizar_Click, so change all four together.
+                If objPop.MessageCount <= 20 Then
+                    EscribirEnTray(CStr(objPop.MessageCount))
+                Else
+                    EscribirEnTray("Buy")
+                End If
+                objPop.Close()
             End If
+        Catch ex As Exception
+            ' The connection is closed before Login tells of the error.
             objPop.Close()
-        End If
+            Throw
+        End Try
         objPop = Nothing
     End Sub
 
@@ -211,7 +223,12 @@ Public Class frmMain
             Dim IconHandle As IntPtr = myImage.GetHicon
             Dim myIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(IconHandle)
             Me.Tray.Icon = myIcon
-            IconHandle = Nothing
+            myGraphics.Dispose()
+            myBrush.Dispose()
+            myImage.Dispose()
+            ' The icon drawn before is destroyed now that the tray shows this one (user32 is Windows' own).
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(IconoDibujado)
+            IconoDibujado = IconHandle
         Else
             Dim myImage As New Bitmap(32, 16)
             Dim myBrush As New SolidBrush(Me.Tipografia.Color)
@@ -220,7 +237,12 @@ Public Class frmMain
             Dim IconHandle As IntPtr = myImage.GetHicon
             Dim myIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(IconHandle)
             Me.Tray.Icon = myIcon
-            IconHandle = Nothing
+            myGraphics.Dispose()
+            myBrush.Dispose()
+            myImage.Dispose()
+            ' The icon drawn before is destroyed now that the tray shows this one (user32 is Windows' own).
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(IconoDibujado)
+            IconoDibujado = IconHandle
         End If
     End Sub
 
@@ -228,59 +250,78 @@ Public Class frmMain
         Dim objheader As Pop3Message
         Dim objPop As New pop3.Mail.Pop.Pop3
 
-        If ConectarPOP(objPop) Then
-            objPop.GetAccountStat()
-            Dim Subjects As New frmListSubjects
-            Dim x As Integer
-            Dim dttMensajes As New DataTable
-            dttMensajes.TableName = "Mensajes"
-            dttMensajes.Columns.Add("nro")
-            dttMensajes.Columns.Add("Fecha")
-            dttMensajes.Columns.Add("De")
-            dttMensajes.Columns.Add("Subject")
+        Try
+            If ConectarPOP(objPop) Then
+                objPop.GetAccountStat()
+                Dim Subjects As New frmListSubjects
+                Dim x As Integer
+                Dim dttMensajes As New DataTable
+                dttMensajes.TableName = "Mensajes"
+                dttMensajes.Columns.Add("nro")
+                dttMensajes.Columns.Add("Fecha")
+                dttMensajes.Columns.Add("De")
+                dttMensajes.Columns.Add("Subject")
 
-            Dim drwVarios As DataRow
-            ' POP3 message numbers start at 1. With no messages the loop does not run and an empty
-            ' table is shown.
-            For x = 1 To objPop.MessageCount
-                objheader = objPop.GetMessageHeader(x)
-                drwVarios = dttMensajes.NewRow
-                ' The server's message number is kept so a row can be matched to its message.
-                drwVarios("nro") = x
-                drwVarios("Fecha") = TimeStamp2DateTime(objheader.Timestamp)
-                drwVarios("De") = objheader.FromAddress
-                drwVarios("Subject") = objheader.Subject
-                dttMensajes.Rows.Add(drwVarios)
-            Next
-            Subjects.Insertar(dttMensajes)
-            Datos = Datos
-            Subjects.Visible = True
+                Dim drwVarios As DataRow
+                ' POP3 message numbers start at 1. With no messages the loop does not run and an empty
+                ' table is shown.
+                For x = 1 To objPop.MessageCount
+                    objheader = objPop.GetMessageHeader(x)
+                    drwVarios = dttMensajes.NewRow
+                    ' The server's message number is kept so a row can be matched to its message.
+                    drwVarios("nro") = x
+                    drwVarios("Fecha") = TimeStamp2DateTime(objheader.Timestamp)
+                    drwVarios("De") = objheader.FromAddress
+                    drwVarios("Subject") = objheader.Subject
+                    dttMensajes.Rows.Add(drwVarios)
+                Next
+                Subjects.Insertar(dttMensajes)
+                Datos = Datos
+                Subjects.Visible = True
+                objPop.Close()
+            End If
+        Catch ex As Exception
             objPop.Close()
-        End If
+        End Try
         objPop = Nothing
     End Sub
 
     Private Sub RelojRevisa_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RelojRevisa.Tick
         Dim objPop As New pop3.Mail.Pop.Pop3
-        If ConectarPOP(objPop) Then
-            objPop.GetAccountStat()
-            If objPop.MessageCount <= 20 Then
-                EscribirEnTray(CStr(objPop.MessageCount))
-            Else
-                EscribirEnTray("Buy")
+        Try
+            If ConectarPOP(objPop) Then
+                objPop.GetAccountStat()
+                If objPop.MessageCount <= 20 Then
+                    EscribirEnTray(CStr(objPop.MessageCount))
+                Else
+                    EscribirEnTray("Buy")
+                End If
+                objPop.Close()
             End If
+        Catch ex As Exception
+            ' A refused login or a dropped connection leaves the count as it is, as an unreachable
+            ' server does.
             objPop.Close()
-        End If
+        End Try
         objPop = Nothing
     End Sub
 
     Private Sub btnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuscar.Click
-        Me.Programa.ShowDialog()
-        Me.txtPathMail.Text = Me.Programa.FileName.ToString
+        If Me.Programa.ShowDialog() = DialogResult.OK Then
+            Me.txtPathMail.Text = Me.Programa.FileName.ToString
+        End If
     End Sub
 
     Private Sub mnuAbrirMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbrirMail.Click
-        Shell(Datos.PathMail, AppWinStyle.MaximizedFocus)
+        Try
+            Shell(Datos.PathMail, AppWinStyle.MaximizedFocus)
+        Catch ex As Exception
+            If Datos.Idioma = "English" Then
+                MsgBox("Could not open the mail program", MsgBoxStyle.Critical, "EcoCheckMail")
+            Else
+                MsgBox("No se pudo abrir el programa de correo", MsgBoxStyle.Critical, "EcoCheckMail")
+            End If
+        End Try
     End Sub
     Private Sub mnuConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConfig.Click
         Me.Visible = True
@@ -314,15 +355,19 @@ Public Class frmMain
     Private Sub Tray_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Tray.MouseUp
         If e.Button = MouseButtons.Left Then
             Dim objPop As New pop3.Mail.Pop.Pop3
-            If ConectarPOP(objPop) Then
-                objPop.GetAccountStat()
-                If objPop.MessageCount <= 20 Then
-                    EscribirEnTray(CStr(objPop.MessageCount))
-                Else
-                    EscribirEnTray("Buy")
+            Try
+                If ConectarPOP(objPop) Then
+                    objPop.GetAccountStat()
+                    If objPop.MessageCount <= 20 Then
+                        EscribirEnTray(CStr(objPop.MessageCount))
+                    Else
+                        EscribirEnTray("Buy")
+                    End If
+                    objPop.Close()
                 End If
+            Catch ex As Exception
                 objPop.Close()
-            End If
+            End Try
             objPop = Nothing
         End If
     End Sub
@@ -343,6 +388,11 @@ Public Class frmMain
         End If
     End Function
     Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGrabar.Click
+        ' Port and minutes are checked before any field of Datos changes, as CInt below would throw.
+        If Not IsNumeric(Me.txtPort.Text) Or Not IsNumeric(Me.txtLapso.Text) Then
+            MsgBox("Puerto o minutos no válidos / Invalid port or minutes")
+            Exit Sub
+        End If
         Try
             ' SelectedItem is Nothing when no language is chosen, so ToString throws. The save
             ' then stops before any field is touched.
@@ -354,8 +404,6 @@ Public Class frmMain
 
         Datos.NombreCuenta = "default"
         Datos.host = Me.txtServidor.Text.ToString
-        ' CInt throws on empty or non-numeric text. Fields assigned above are then already changed
-        ' in Datos, but setup.ini is not written.
         Datos.port = CInt(Me.txtPort.Text.ToString)
         Datos.Username = Me.txtUsuario.Text.ToString
         Datos.Password = Me.txtClave.Text.ToString
@@ -373,9 +421,9 @@ Public Class frmMain
     End Sub
     Private Sub SetearInicio(ByVal inicio As Boolean)
         If inicio Then
-            ' The stored path is the working directory plus EcoGetMail.exe. It is written under
+            ' The stored path is the program's folder plus EcoGetMail.exe. It is written under
             ' the current user's Run key.
-            Dim ruta As String = System.IO.Directory.GetCurrentDirectory & "\EcoGetMail.exe"
+            Dim ruta As String = Application.StartupPath & "\EcoGetMail.exe"
 
             Registry.CurrentUser. _
                    OpenSubKey("SOFTWARE\MICROSOFT\WINDOWS\CURRENTVERSION\RUN", True).SetValue( _
@@ -415,15 +463,21 @@ Public Class frmMain
 
     Private Sub mnuActualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuActualizar.Click
         Dim objPop As New pop3.Mail.Pop.Pop3
-        If ConectarPOP(objPop) Then
-            objPop.GetAccountStat()
-            If objPop.MessageCount <= 20 Then
-                EscribirEnTray(CStr(objPop.MessageCount))
-            Else
-                EscribirEnTray("Buy")
+        Try
+            If ConectarPOP(objPop) Then
+                objPop.GetAccountStat()
+                If objPop.MessageCount <= 20 Then
+                    EscribirEnTray(CStr(objPop.MessageCount))
+                Else
+                    EscribirEnTray("Buy")
+                End If
+                objPop.Close()
             End If
+        Catch ex As Exception
+            ' A refused login or a dropped connection leaves the count as it is, as an unreachable
+            ' server does.
             objPop.Close()
-        End If
+        End Try
         objPop = Nothing
     End Sub
 

@@ -23,6 +23,12 @@ Public Class BuzonTests
         Assert.Equal(5 * 60000, frm.RelojRevisa.Interval)
         Dim icono As String = Pixeles(frm)
         Assert.Equal(Dibujo(frm, "3"), icono)
+
+        ' A stored interval of 0 minutes still starts, checking every minute.
+        File.WriteAllText("setup.ini", File.ReadAllText("setup.ini").Replace("MinutosCheck=5", "MinutosCheck=0"))
+        frm = Arrancar()
+        Assert.Equal(60000, frm.RelojRevisa.Interval)
+        Assert.Equal(icono, Pixeles(frm))
     End Sub
 
     <Fact>
@@ -82,12 +88,21 @@ Public Class BuzonTests
     End Sub
 
     <Fact>
-    Public Sub UnServidorInalcanzableDejaLaCuentaComoEstaba()
+    Public Sub UnServidorInalcanzableOQueRechazaDejaLaCuentaComoEstaba()
         EscribirSetup("eco", "eco", PuertoLibre(), "Español")
         Dim frm As frmMain = Nothing
         Assert.Null(Mensaje(Sub() frm = Arrancar()))
         Dim icono As String = Pixeles(frm)
         frm.mnuActualizar.PerformClick()
+        Assert.Equal(icono, Pixeles(frm))
+
+        ' A server that answers with an error is handled on a tick, a click and each menu item.
+        frmMain.Datos.port = servidor.Puerto
+        frmMain.Datos.Password = "mala"
+        Invocar(frm, "RelojRevisa_Tick", frm.RelojRevisa, EventArgs.Empty)
+        Invocar(frm, "Tray_MouseUp", frm.Tray, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        frm.mnuActualizar.PerformClick()
+        frm.mnuSubjects.PerformClick()
         Assert.Equal(icono, Pixeles(frm))
     End Sub
 End Class

@@ -21,8 +21,16 @@ Public Class ConfiguracionTests
     <Fact>
     Public Sub GrabarEscribeSetupYArrancaElReloj()
         Dim frm As frmMain = Arrancar()
+        frm.txtPort.Text = "110"
+        frm.txtLapso.Text = "7"
         Assert.Equal("Falta el idioma / Language missing", Mensaje(Sub() frm.btnGrabar.PerformClick()))
         Assert.False(File.Exists("setup.ini"))
+        Llenar(frm, servidor.Puerto, 0)
+        frm.txtPort.Text = ""
+        Dim antes As frmMain.UserMail = frmMain.Datos
+        Assert.Equal("Puerto o minutos no válidos / Invalid port or minutes", Mensaje(Sub() frm.btnGrabar.PerformClick()))
+        Assert.False(File.Exists("setup.ini"))
+        Assert.Equal(antes, frmMain.Datos)
 
         Llenar(frm, servidor.Puerto, 0)
         frm.txtPathMail.Text = "/usr/bin/correo"
@@ -65,7 +73,7 @@ Public Class ConfiguracionTests
         Llenar(frm, servidor.Puerto, 0)
         frm.chkStartup.Checked = True
         frm.btnGrabar.PerformClick()
-        Assert.Equal(Directory.GetCurrentDirectory() & "\EcoGetMail.exe", ValorDeRun())
+        Assert.Equal(Application.StartupPath & "\EcoGetMail.exe", ValorDeRun())
 
         frm.mnuConfig.PerformClick()
         frm.chkStartup.Checked = False

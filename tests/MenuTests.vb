@@ -15,7 +15,9 @@ Public Class MenuTests
         Dim programa As String = Path.Combine(carpeta, "correo.sh")
         File.WriteAllText(programa, "#!/bin/sh" & vbLf & "touch " & carpeta & "/abierto" & vbLf)
         Correr("chmod", "+x " & programa)
+        EscribirSetup("eco", "eco", servidor.Puerto, "English")
         Dim frm As frmMain = Arrancar()
+        Assert.Equal("Could not open the mail program", Mensaje(Sub() frm.mnuAbrirMail.PerformClick()))
         Dim elegido As Boolean = False
         ConDialogo(Sub() frm.btnBuscar.PerformClick(), _
                    Sub()
