@@ -11,6 +11,7 @@ base_dir = $dir/run
 log_path = $dir/dovecot.log
 ssl = no
 disable_plaintext_auth = no
+auth_failure_delay = 0
 first_valid_uid = 1
 mail_location = maildir:~/Maildir
 service pop3-login {
