@@ -226,9 +226,6 @@ Public Class frmMain
             myGraphics.Dispose()
             myBrush.Dispose()
             myImage.Dispose()
-            ' The icon drawn before is destroyed now that the tray shows this one (user32 is Windows' own).
-            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(IconoDibujado)
-            IconoDibujado = IconHandle
         Else
             Dim myImage As New Bitmap(32, 16)
             Dim myBrush As New SolidBrush(Me.Tipografia.Color)
@@ -240,10 +237,10 @@ Public Class frmMain
             myGraphics.Dispose()
             myBrush.Dispose()
             myImage.Dispose()
-            ' The icon drawn before is destroyed now that the tray shows this one (user32 is Windows' own).
-            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(IconoDibujado)
-            IconoDibujado = IconHandle
         End If
+        ' The icon drawn before is destroyed now that the tray shows this one (user32 is Windows' own).
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(IconoDibujado)
+        IconoDibujado = Me.Tray.Icon.Handle
     End Sub
 
     Private Sub mnuSubjects_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubjects.Click
