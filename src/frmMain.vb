@@ -273,7 +273,6 @@ Public Class frmMain
                     dttMensajes.Rows.Add(drwVarios)
                 Next
                 Subjects.Insertar(dttMensajes)
-                Datos = Datos
                 Subjects.Visible = True
                 objPop.Close()
             End If
