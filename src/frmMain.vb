@@ -304,7 +304,7 @@ Public Class frmMain
 
     Private Sub btnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuscar.Click
         If Me.Programa.ShowDialog() = DialogResult.OK Then
-            Me.txtPathMail.Text = Me.Programa.FileName.ToString
+            Me.txtPathMail.Text = Me.Programa.FileName
         End If
     End Sub
 
@@ -399,13 +399,13 @@ Public Class frmMain
         End Try
 
         Datos.NombreCuenta = "default"
-        Datos.host = Me.txtServidor.Text.ToString
-        Datos.port = CInt(Me.txtPort.Text.ToString)
-        Datos.Username = Me.txtUsuario.Text.ToString
-        Datos.Password = Me.txtClave.Text.ToString
-        Datos.MinutosCheck = CInt(Me.txtLapso.Text.ToString)
-        Datos.PathMail = Me.txtPathMail.Text.ToString
-        Datos.TimeOut = Me.txtTimeOut.Text.ToString
+        Datos.host = Me.txtServidor.Text
+        Datos.port = CInt(Me.txtPort.Text)
+        Datos.Username = Me.txtUsuario.Text
+        Datos.Password = Me.txtClave.Text
+        Datos.MinutosCheck = CInt(Me.txtLapso.Text)
+        Datos.PathMail = Me.txtPathMail.Text
+        Datos.TimeOut = Me.txtTimeOut.Text
         AgregarConfiguracion(Datos, "setup.ini")
         ' The file is read back so Datos holds the same values a later start will load.
         Datos = LeerConfiguracion("setup.ini")
