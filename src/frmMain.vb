@@ -53,9 +53,7 @@ Public Class frmMain
 
     Function Base64(ByVal input As String) As String
         Dim buffer As [Byte]() = Encoding.ASCII.GetBytes(input)
-        Dim salida As String
-        salida = input
-        Return salida
+        Return input
     End Function
     ''' <summary>
     ''' The first image in Iconos serves as the form and tray icon until a count is drawn.
